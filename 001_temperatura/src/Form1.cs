@@ -286,6 +286,7 @@ namespace temperatura
                 if ((bufor[0] == 0x24) && (bufor[9] == 0x24))
                 {
                     przetworzDane(bufor);
+                    StartStopTemp = bufor[7];
                     // A valid frame stops polling and clears the miss count. The check on bufor[8]
                     // below can set Start again, and it runs even for a frame that was rejected.
                     Start = false;
@@ -524,7 +525,7 @@ namespace temperatura
                         lbStSt6.Text = "Start 6";
                     }));
             }
-            if ((StartStopTemp & 0x04) == 0)
+            if ((StartStopTemp & 0x40) == 0)
             {
                 lbStSt7.Invoke((Action)(() =>
                     {
@@ -538,7 +539,7 @@ namespace temperatura
                         lbStSt7.Text = "Start 7";
                     }));
             }
-            if ((StartStopTemp & 0x08) == 0)
+            if ((StartStopTemp & 0x80) == 0)
             {
                 lbStSt8.Invoke((Action)(() =>
                     {
