@@ -29,12 +29,17 @@ namespace StandIns
             if (args.Length > 1 && args[1] == "--test")
             {
                 var bytes = args.Skip(2).Select(a => Convert.ToByte(a, 16)).ToArray();
-                while (true)
+                new Thread(() =>
                 {
-                    output.Write(bytes, 0, bytes.Length);
-                    output.Flush();
-                    Thread.Sleep(200);
-                }
+                    while (true)
+                    {
+                        output.Write(bytes, 0, bytes.Length);
+                        output.Flush();
+                        Thread.Sleep(200);
+                    }
+                }) { IsBackground = true }.Start();
+                while (input.ReadByte() != -1) { }
+                return 0;
             }
             string heightFile = args[0];
             var heights = new List<int>();   // tenths of a mm, rising

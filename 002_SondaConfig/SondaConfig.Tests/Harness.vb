@@ -28,10 +28,22 @@ Module Harness
     ''' <summary>
     ''' Starts the probe stand-in with the height (mm, or "status N") and its other arguments.
     ''' </summary>
-    Public Sub Sonda(ByVal poczatkowa As String, ByVal ParamArray argumenty() As String)
+    ''' <summary>
+    ''' Stops the stand-in; with formy:=True also disposes every form the test left open.
+    ''' </summary>
+    Public Sub Zatrzymaj(Optional ByVal formy As Boolean = False)
         For Each p As Process In Uruchomione
             If Not p.HasExited Then p.Kill()
         Next
+        If formy Then
+            For Each okno As Form In Application.OpenForms.Cast(Of Form).ToList()
+                okno.Dispose()
+            Next
+        End If
+    End Sub
+
+    Public Sub Sonda(ByVal poczatkowa As String, ByVal ParamArray argumenty() As String)
+        Zatrzymaj()
         Dim katalog As String = Path.Combine(Path.GetTempPath(), "sonda" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(katalog)
         Environment.CurrentDirectory = katalog

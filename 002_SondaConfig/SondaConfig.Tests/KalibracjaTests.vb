@@ -7,9 +7,7 @@ Public Class KalibracjaTests
     Implements IDisposable
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each okno As Form In Application.OpenForms.Cast(Of Form).ToList()
-            okno.Dispose()
-        Next
+        Zatrzymaj(True)
     End Sub
 
     ''' <summary>

@@ -5,9 +5,7 @@ Public Class MenuTests
     Implements IDisposable
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each okno As Form In Application.OpenForms.Cast(Of Form).ToList()
-            okno.Dispose()
-        Next
+        Zatrzymaj(True)
     End Sub
 
     Private Function Widoczne() As IEnumerable(Of Form)

@@ -40,5 +40,6 @@ Public Class ModulTests
         Assert.Empty(port.InputStream)
         port.Close()
         Assert.ThrowsAny(Of IO.IOException)(Sub() port.Open(2, 115200, 8, Rs232.DataParity.Parity_None, Rs232.DataStopBit.StopBit_1, 4096))
+        Zatrzymaj()
     End Sub
 End Class
