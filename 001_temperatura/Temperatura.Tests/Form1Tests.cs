@@ -20,7 +20,7 @@ namespace Temperatura.Tests
         public void Dispose()
         {
             form.Dispose();
-            foreach (var p in standIns) { try { p.Kill(); } catch (InvalidOperationException) { } }
+            foreach (var p in standIns) { try { p.Kill(); } catch (Exception) { /* it has ended already */ } }
         }
 
         Label Text(string name) => Get<Label>(form, name);

@@ -33,8 +33,13 @@ Module Harness
     ''' </summary>
     Public Sub Zatrzymaj(Optional ByVal formy As Boolean = False)
         For Each p As Process In Uruchomione
-            If Not p.HasExited Then p.Kill()
+            Try
+                p.Kill()
+            Catch ex As Exception
+                ' It has ended already.
+            End Try
         Next
+        Uruchomione.Clear()
         If formy Then
             For Each okno As Form In Application.OpenForms.Cast(Of Form).ToList()
                 okno.Dispose()
