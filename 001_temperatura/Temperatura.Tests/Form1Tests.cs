@@ -14,8 +14,9 @@ namespace Temperatura.Tests
     {
         readonly List<Process> standIns = new List<Process>();
         readonly Form1 form = new Form1();
+        readonly List<string> startBoxes;
 
-        public Form1Tests() => form.Show();
+        public Form1Tests() => startBoxes = ClosingBoxes(form.Show);
 
         public void Dispose()
         {
@@ -26,11 +27,12 @@ namespace Temperatura.Tests
         Label Text(string name) => Get<Label>(form, name);
 
         [Fact]
-        public void T1_StartShowsBrakAndListsThePorts()
+        public void T1_StartShowsBrakAndListsThePortsOrWarnsOfNone()
         {
             Assert.Equal("Brak", Text("lbTemp1").Text);
             Assert.Equal("Brak 8", Text("lbStSt8").Text);
             Assert.Equal(SerialPort.GetPortNames(), Get<ComboBox>(form, "cmbPortNumer").Items.Cast<string>());
+            Assert.Equal(SerialPort.GetPortNames().Length == 0 ? new[] { "UWAGA BRAK COM" } : new string[0], startBoxes);
         }
 
         [Fact]

@@ -26,9 +26,6 @@ Module Harness
     End Function
 
     ''' <summary>
-    ''' Starts the probe stand-in with the height (mm, or "status N") and its other arguments.
-    ''' </summary>
-    ''' <summary>
     ''' Stops the stand-in; with formy:=True also disposes every form the test left open.
     ''' </summary>
     Public Sub Zatrzymaj(Optional ByVal formy As Boolean = False)
@@ -47,6 +44,9 @@ Module Harness
         End If
     End Sub
 
+    ''' <summary>
+    ''' Starts the probe stand-in with the height (mm, or "status N") and its other arguments.
+    ''' </summary>
     Public Sub Sonda(ByVal poczatkowa As String, ByVal ParamArray argumenty() As String)
         Zatrzymaj()
         Dim katalog As String = Path.Combine(Path.GetTempPath(), "sonda" & Guid.NewGuid().ToString("N"))
