@@ -19,7 +19,7 @@ namespace StandIns
         {
             var program = Assembly.LoadFrom(args[0]);
             new Thread(Watch) { IsBackground = true }.Start();
-            program.EntryPoint.Invoke(null, program.EntryPoint.GetParameters().Length == 0 ? null : new object[] { new string[0] });
+            program.EntryPoint.Invoke(null, null);
             return 0;
         }
 
