@@ -68,6 +68,9 @@ Public Class MenuTests
         Dim frm As New frmTestPracy
         Odpowiadajac(AddressOf frm.Show, "Anuluj")
         Assert.Equal(GetType(frmMain), Widoczne().Single().GetType())
+        Dim kal As New frmKal1Sondy
+        Odpowiadajac(AddressOf kal.Show, "Anuluj")
+        Assert.False(kal.Visible Or kal.Timer1.Enabled)
     End Sub
 
     <Fact>

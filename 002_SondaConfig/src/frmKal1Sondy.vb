@@ -99,6 +99,7 @@ Public Class frmKal1Sondy
             Timer1.Enabled = True
         Else
             Me.Close()
+            Exit Sub
         End If
         oOptionsForm.Close()
         oOptionsForm = Nothing
