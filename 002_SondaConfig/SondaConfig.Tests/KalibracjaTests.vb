@@ -129,6 +129,12 @@ Public Class KalibracjaTests
         Assert.Equal("Pamietaj o poprawnym wprowadzeniu danych: nr rejestracyjny oraz pojemności baków", Odpowiadajac(AddressOf frm.btnPobierzZPlikuDoTabeli.PerformClick, Plik(wiersze)).Last())
         Assert.Equal(5, frm.ListView1.Items.Count)
         Assert.Equal("0150,0 mm", frm.ListView1.Items(4).SubItems(2).Text)
+        frm.txtRejestracja.Text = "PO777"
+        frm.txtBAK.Text = "80"
+        Assert.Equal("Kalibracja sondy została wysłana i przeprowadzona pozytywnie", Odpowiadajac(AddressOf frm.btnKalibruj.PerformClick, "OK", "OK")(1))
+        Assert.Equal("$BEGIN!WYS_$H00000!OBJ_$V00000!$NEXT!WYS_$H01500!OBJ_$V00075!$NEXT!WYS_$H02000!OBJ_$V00100!$NEXT!WYS_$H02500!OBJ_$V00125!" &
+                     "$NEXT!WYS_$H03000!OBJ_$V00150!$NEXT!WYS_$H03500!OBJ_$V00175!$NEXT!WYS_$H09999!OBJ_$V00220!$REJESTR!$PO777!$END!", Pytanie_Kalibracja)
+        Zapis("PO777")
 
         frm.btnCzysc.PerformClick()
         Assert.Equal("W pliku jest za mało pozycji dla tabeli!", Odpowiadajac(AddressOf frm.btnPobierzZPlikuDoTabeli.PerformClick, Plik(wiersze.Take(4).ToArray())).Last())

@@ -1259,7 +1259,7 @@ Public Class frmKal1Sondy
                     MsgBox("Pamietaj o poprawnym wprowadzeniu danych: nr rejestracyjny oraz pojemności baków")
                     btnDodajPunktPomiaru.Enabled = False
                     btnKalibruj.Enabled = True
-                    IloscPomiarow = ListView1.Items.Count
+                    IloscPomiarow = ListView1.Items.Count + 1
 
                 End If
 
