@@ -65,6 +65,18 @@ namespace Temperatura.Tests
         }
 
         [Fact]
+        public void T3_AFrameIsDecodedWhenMoreThanTenBytesWait()
+        {
+            Connect(form, StandIn(standIns, "23.5 -1 brak"));
+            var port = Get<SerialPort>(form, "serialPort1");
+            Call(form, "timer2_Tick", form, EventArgs.Empty);
+            Call(form, "timer2_Tick", form, EventArgs.Empty);
+            for (int i = 0; i < 100 && port.BytesToRead < 20; i++) System.Threading.Thread.Sleep(20);
+            Poll(form);
+            Assert.Equal("+23,5", Text("lbTemp1").Text);
+        }
+
+        [Fact]
         public void T3_FaultOnSensorThreeIsALostUnitAndAllMissingIsCorrect()
         {
             var frame = new byte[] { 0x24, 0xFF, 0xFF, 0x99, 0x99, 0xFF, 0xFF, 0, 0, 0x24 };

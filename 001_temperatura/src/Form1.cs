@@ -267,38 +267,37 @@ namespace temperatura
         }
 
         /// <summary>
-        /// This runs on a thread-pool thread, not the UI thread. Only a read of exactly 10 bytes is
-        /// used. Any other count is left in the driver buffer until a later event sees exactly 10
-        /// bytes.
+        /// This runs on a thread-pool thread, not the UI thread. Fewer than 10 bytes are left in the
+        /// driver buffer until a later event; from 10 bytes on, the first 10 are read as one frame.
         /// </summary>
         private void serialPort1_DataReceived(object sender, System.IO.Ports.SerialDataReceivedEventArgs e)
         {
             int ile;
             ile = serialPort1.BytesToRead;
-            if (ile == 10)
+            if (ile >= 10)
             {
-                serialPort1.Read(bufor, 0, ile);
+                serialPort1.Read(bufor, 0, 10);
                 // Anything that came in after the frame is dropped, so the next read starts on a
                 // new frame.
                 serialPort1.DiscardInBuffer();
-                // The frame must start and end with 0x24. Any other frame is not decoded and does
-                // not reset the retry counter.
+                // The frame must start and end with 0x24. Any other frame is not decoded, does not
+                // reset the retry counter and leaves Start as it is.
                 if ((bufor[0] == 0x24) && (bufor[9] == 0x24))
                 {
                     przetworzDane(bufor);
                     StartStopTemp = bufor[7];
                     // A valid frame stops polling and clears the miss count. The check on bufor[8]
-                    // below can set Start again, and it runs even for a frame that was rejected.
+                    // below can set Start again.
                     Start = false;
                     probyPolaczenia = 0;
-                }
-                if (bufor[8] < 10)
-                {
-                    Start = true;
-                }
-                else
-                {
-                    Start = false;
+                    if (bufor[8] < 10)
+                    {
+                        Start = true;
+                    }
+                    else
+                    {
+                        Start = false;
+                    }
                 }
                 // The button is disabled on connect until the first 10-byte frame arrives. It has
                 // to be re-enabled through Invoke because this handler is off the UI thread.
