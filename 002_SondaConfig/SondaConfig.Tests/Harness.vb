@@ -67,8 +67,8 @@ Module Harness
 
     ''' <summary>
     ''' Runs akcja while a timer answers each modal dialog that opens, in order: the text of the
-    ''' button to click, or for a file dialog the file to open ("OK" when none is left). Returns each
-    ''' dialog's message (a message box) or title.
+    ''' button to click, or for a file dialog the file to open or "Cancel" ("OK" when none is left).
+    ''' Returns each dialog's message (a message box) or title.
     ''' </summary>
     Public Function Odpowiadajac(ByVal akcja As Action, ByVal ParamArray odpowiedzi() As String) As List(Of String)
         Dim teksty As New List(Of String)
@@ -82,7 +82,7 @@ Module Harness
                                        Dim odpowiedz As String = If(kolejka.Count > 0, kolejka.Dequeue(), "OK")
                                        Dim typ As String = okno.GetType().Name
                                        teksty.Add(If(typ = "MessageBoxForm", CStr(Pole(okno, "msgbox_text")), okno.Text))
-                                       If typ = "DialogForm" AndAlso TypeOf Pole(okno, "owner") Is FileDialog Then
+                                       If typ = "DialogForm" AndAlso TypeOf Pole(okno, "owner") Is FileDialog AndAlso odpowiedz <> "Cancel" Then
                                            Dim dialog As Object = Pole(okno, "owner")
                                            CType(Pole(dialog, "fileNameComboBox"), ComboBox).Text = odpowiedz
                                            odpowiedz = CType(Pole(dialog, "openSaveButton"), Button).Text.Replace("&", "")

@@ -63,11 +63,14 @@ Public Class KalibracjaTests
         Assert.StartsWith("Błąd wskazania litrów", Punkt(frm, "250.0", "5").Single())
         Assert.StartsWith("Błąd wskazania wysokości", Punkt(frm, "320.0", "20").Single())
         Assert.StartsWith("Poziom mierzonej cieczy osiągnął minimum", Punkt(frm, "0.8", "20").Single())
+        Assert.StartsWith("Proszę uzupełnić dane", Punkt(frm, "status 2", "20").Single())
         Assert.Equal({"0350,0 mm", "0300,0 mm"}, frm.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(2).Text))
 
         frm.btnCzysc.PerformClick()
         Assert.Equal(0, frm.ListView1.Items.Count)
         Assert.Equal(1, IloscPomiarow)
+        frm.txtBAK.Text = "80"
+        Assert.False(frm.btnKalibruj.Enabled)
 
         frm.rdKalibracja2bak.Checked = True
         frm.txtBAK.Text = "30"
@@ -79,7 +82,7 @@ Public Class KalibracjaTests
     Public Sub S6_KalibrujSendsTheTableAndWritesTheFile()
         Sonda("350.0")
         Dim frm As frmKal1Sondy = Kalibracja()
-        frm.txtRejestracja.Text = "TEST6"
+        frm.txtRejestracja.Text = "TEST-6"
         frm.txtBAK.Text = "100"
         Punkt(frm, "350.0", Nothing)
         Punkt(frm, "300.0", "10")
@@ -87,6 +90,12 @@ Public Class KalibracjaTests
         Punkt(frm, "200.0", "30")
         Punkt(frm, "150.0", "40")
 
+        ' The probe answers $ERR for a registration that is not all letters and digits.
+        Assert.Equal("Błąd Kalibracji", Odpowiadajac(AddressOf frm.btnKalibruj.PerformClick, "OK", "OK").Last())
+        Assert.True(frm.Timer1.Enabled And Not fKalibracja)
+        Assert.Empty(Directory.GetFiles(Application.StartupPath, "*_TEST-6.svksc"))
+
+        frm.txtRejestracja.Text = "TEST6"
         Dim teksty As List(Of String) = Odpowiadajac(AddressOf frm.btnKalibruj.PerformClick, "OK", "OK")
 
         Assert.Equal("Kalibracja sondy została wysłana i przeprowadzona pozytywnie", teksty(1))
@@ -112,6 +121,10 @@ Public Class KalibracjaTests
         Dim nazwa As String = Plik("[KALIBRACJA]", "$BEGIN!WYS_$H00000!OBJ_$V00000!$NEXT!WYS_$H09999!OBJ_$V00200!$REJESTR!$PLIK8!$END!",
                                    "[EFEKT PO KALIBRACJI]", "", "[WARTOSC MAX]", "200", "[AUTO]", "PLIK8", "[POJEMNOSC BAKU BIEZACEGO]", "100")
 
+        Dim zly As String = Plik("[KALIBRACJA]", "$BEGIN!WYS_$H00000!OBJ_$V00000!$NEXT!WYS_$H09999!OBJ_$V00200!$REJESTR!$PLIK-8!$END!")
+        Assert.Equal("Błąd Kalibracji", Odpowiadajac(AddressOf frm.btnPlik.PerformClick, zly, "Yes", "OK", "OK").Last())
+        Assert.True(frm.Timer1.Enabled And Not fKalibracja)
+
         Dim teksty As List(Of String) = Odpowiadajac(AddressOf frm.btnPlik.PerformClick, nazwa, "Yes", "OK", "OK")
         Assert.Equal("Kalibracja sondy została wysłana i przeprowadzona pozytywnie", teksty(3))
         Assert.StartsWith("[KALIBRACJA]" & vbCrLf & "$BEGIN!WYS_$H00000!", Zapis("PLIK8_z_pliku"))
@@ -129,6 +142,7 @@ Public Class KalibracjaTests
         Assert.Equal("Pamietaj o poprawnym wprowadzeniu danych: nr rejestracyjny oraz pojemności baków", Odpowiadajac(AddressOf frm.btnPobierzZPlikuDoTabeli.PerformClick, Plik(wiersze)).Last())
         Assert.Equal(5, frm.ListView1.Items.Count)
         Assert.Equal("0150,0 mm", frm.ListView1.Items(4).SubItems(2).Text)
+        Assert.True(frm.Timer1.Enabled And Not fKalibracja)
         frm.txtRejestracja.Text = "PO777"
         frm.txtBAK.Text = "80"
         Assert.Equal("Kalibracja sondy została wysłana i przeprowadzona pozytywnie", Odpowiadajac(AddressOf frm.btnKalibruj.PerformClick, "OK", "OK")(1))
@@ -139,6 +153,19 @@ Public Class KalibracjaTests
         frm.btnCzysc.PerformClick()
         Assert.Equal("W pliku jest za mało pozycji dla tabeli!", Odpowiadajac(AddressOf frm.btnPobierzZPlikuDoTabeli.PerformClick, Plik(wiersze.Take(4).ToArray())).Last())
         Assert.Equal(0, frm.ListView1.Items.Count)
+        Assert.True(frm.Timer1.Enabled And Not fKalibracja)
+        Assert.Equal("Nie wskazano żadnego pliku.", Odpowiadajac(AddressOf frm.btnPobierzZPlikuDoTabeli.PerformClick, "Cancel").Last())
+        Assert.True(frm.Timer1.Enabled And Not fKalibracja)
+
+        ' A probe that does not answer the calibration.
+        Sonda("0", "--test")
+        Dim cicha As frmKal1Sondy = Kalibracja()
+        Odpowiadajac(AddressOf cicha.btnPobierzZPlikuDoTabeli.PerformClick, Plik(wiersze))
+        cicha.txtRejestracja.Text = "PO778"
+        cicha.txtBAK.Text = "80"
+        Odpowiadajac(AddressOf cicha.btnKalibruj.PerformClick, "OK")
+        Assert.True(cicha.Timer1.Enabled And Not fKalibracja)
+        Zapis("PO778")
     End Sub
 
     <Fact>

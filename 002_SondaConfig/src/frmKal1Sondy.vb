@@ -316,7 +316,7 @@ Public Class frmKal1Sondy
     Private Sub btnDodajPunktPomiaru_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDodajPunktPomiaru.Click
 
         'Wyrazenia obsługujące punkty kalibracji
-        If txtMAX.Text = String.Empty Or txtRejestracja.Text = String.Empty Or fComm = False Then
+        If txtMAX.Text = String.Empty Or txtRejestracja.Text = String.Empty Or fComm = False Or Not lblWYSmm.Text.EndsWith(" mm") Then
             MsgBox("Proszę uzupełnić dane o wartości MAX lub nr rejestracyjnym samochodu!" & vbCrLf & vbCrLf & "lub sprawdzić połączenie jeżeli w polu *WYSOKOŚĆ* jest napis BRAK POŁĄCZENIA", MsgBoxStyle.OkOnly)
         Else
 
@@ -348,7 +348,7 @@ Public Class frmKal1Sondy
             item.SubItems.Add(lblWYSmm.Text)
 
             ' Both parses rely on the label holding the "dddd,d mm" text written by Timer1_Tick;
-            ' for "0123,4 mm" w is 123. A status message in the label makes CInt throw here.
+            ' for "0123,4 mm" w is 123. A status message in the label is turned away above.
             WysMM = CStr(CInt(lblWYSmm.Text.Substring(0, 5)))
             Dim w As Integer = CInt(lblWYSmm.Text.Substring(0, 4))
 
@@ -577,10 +577,10 @@ Public Class frmKal1Sondy
         Odpowiedz_oCP = ""
 
         Try
-        ' "$OK!" is matched one byte at a time with fOCPRead as the position; a mismatch restarts
-        ' at 0 without retesting that byte as "$". And evaluates every operand, so oCP.Read(1)
-        ' runs on each check, including the one that ends the loop. The loop also ends when
-        ' oCP.Read(1) returns -1.
+        ' "$OK!" or "$ERR" is matched one byte at a time with fOCPRead as the position; a mismatch
+        ' drops what was matched and starts again, at 1 when that byte is "$". And evaluates every
+        ' operand, so oCP.Read(1) runs on each check, including the one that ends the loop. The loop
+        ' also ends when oCP.Read(1) returns -1.
         While oCP.Read(1) <> -1 And Odpowiedz_oCP <> "$OK!" And Odpowiedz_oCP <> "$ERR" And fOCPLimit <= 4
             fOCPRead = fOCPRead + 1
             Dim temp As String = ""
@@ -594,23 +594,26 @@ Public Class frmKal1Sondy
                         fOCPRead = 0
                     End If
                 Case 2
-                    If Chr(conv_16(temp)) = "O" Then
+                    If Chr(conv_16(temp)) = "O" Or Chr(conv_16(temp)) = "E" Then
                         Odpowiedz_oCP = Odpowiedz_oCP & Chr(conv_16(temp))
                     Else
-                        fOCPRead = 0
+                        Odpowiedz_oCP = IIf(Chr(conv_16(temp)) = "$", "$", "")
+                        fOCPRead = Len(Odpowiedz_oCP)
                     End If
                 Case 3
-                    If Chr(conv_16(temp)) = "K" Then
+                    If Odpowiedz_oCP & Chr(conv_16(temp)) = "$OK" Or Odpowiedz_oCP & Chr(conv_16(temp)) = "$ER" Then
                         Odpowiedz_oCP = Odpowiedz_oCP & Chr(conv_16(temp))
                     Else
-                        fOCPRead = 0
+                        Odpowiedz_oCP = IIf(Chr(conv_16(temp)) = "$", "$", "")
+                        fOCPRead = Len(Odpowiedz_oCP)
                     End If
 
                 Case 4
-                    If Chr(conv_16(temp)) = "!" Then
+                    If Odpowiedz_oCP & Chr(conv_16(temp)) = "$OK!" Or Odpowiedz_oCP & Chr(conv_16(temp)) = "$ERR" Then
                         Odpowiedz_oCP = Odpowiedz_oCP & Chr(conv_16(temp))
                     Else
-                        fOCPRead = 0
+                        Odpowiedz_oCP = IIf(Chr(conv_16(temp)) = "$", "$", "")
+                        fOCPRead = Len(Odpowiedz_oCP)
                     End If
                 Case Else
                     If Odpowiedz_oCP <> "$OK!" Then
@@ -650,6 +653,7 @@ Public Class frmKal1Sondy
                     MsgBox("Błąd Kalibracji", MsgBoxStyle.Exclamation, "Sonda config - wynik kalibracji")
                     btnKalibruj.Enabled = True
                     Timer1.Enabled = True
+                    fKalibracja = False
                     Exit Sub
                 ElseIf fOCPRead > 4 Then
                     MsgBox("Bład z połączeniem", MsgBoxStyle.Exclamation, "Sonda config - wynik kalibracji")
@@ -663,6 +667,9 @@ Public Class frmKal1Sondy
         Catch ex As Exception
 
         End Try
+        ' Polling resumes also when the probe sent no $OK!.
+        fKalibracja = False
+        Timer1.Enabled = True
 
         ' Wpysanie do pliku danych kalibracyjnych -> Informacja plus oczytana informacja z serial
 
@@ -803,9 +810,8 @@ Public Class frmKal1Sondy
                 ' MaxLength on txtMAX limits only typing.
                 txtMAX.Text = Str(PrzeliczMAX(baki, baki2, iMAX))
             Else
-                ' In single-tank mode this re-enables Kalibruj whenever txtBAK is non-empty, after
-                ' the row-count test above.
-                If txtBAK.Text = String.Empty Then
+                ' In single-tank mode Kalibruj is set again from txtBAK and the row count, as above.
+                If txtBAK.Text = String.Empty Or IloscPomiarow < 5 Or IloscPomiarow > 98 Then
                     btnKalibruj.Enabled = False
                 Else
                     btnKalibruj.Enabled = True
@@ -1087,23 +1093,26 @@ Public Class frmKal1Sondy
                                 fOCPRead = 0
                             End If
                         Case 2
-                            If Chr(conv_16(temp)) = "O" Then
+                            If Chr(conv_16(temp)) = "O" Or Chr(conv_16(temp)) = "E" Then
                                 Odpowiedz_oCP = Odpowiedz_oCP & Chr(conv_16(temp))
                             Else
-                                fOCPRead = 0
+                                Odpowiedz_oCP = IIf(Chr(conv_16(temp)) = "$", "$", "")
+                                fOCPRead = Len(Odpowiedz_oCP)
                             End If
                         Case 3
-                            If Chr(conv_16(temp)) = "K" Then
+                            If Odpowiedz_oCP & Chr(conv_16(temp)) = "$OK" Or Odpowiedz_oCP & Chr(conv_16(temp)) = "$ER" Then
                                 Odpowiedz_oCP = Odpowiedz_oCP & Chr(conv_16(temp))
                             Else
-                                fOCPRead = 0
+                                Odpowiedz_oCP = IIf(Chr(conv_16(temp)) = "$", "$", "")
+                                fOCPRead = Len(Odpowiedz_oCP)
                             End If
 
                         Case 4
-                            If Chr(conv_16(temp)) = "!" Then
+                            If Odpowiedz_oCP & Chr(conv_16(temp)) = "$OK!" Or Odpowiedz_oCP & Chr(conv_16(temp)) = "$ERR" Then
                                 Odpowiedz_oCP = Odpowiedz_oCP & Chr(conv_16(temp))
                             Else
-                                fOCPRead = 0
+                                Odpowiedz_oCP = IIf(Chr(conv_16(temp)) = "$", "$", "")
+                                fOCPRead = Len(Odpowiedz_oCP)
                             End If
                         Case Else
                             If Odpowiedz_oCP <> "$OK!" Then
@@ -1136,6 +1145,7 @@ Public Class frmKal1Sondy
                         MsgBox("Błąd Kalibracji", MsgBoxStyle.Exclamation, "Sonda config - wynik kalibracji")
                         btnKalibruj.Enabled = True
                         Timer1.Enabled = True
+                        fKalibracja = False
                         Exit Sub
                     ElseIf fOCPRead > 4 Then
                         MsgBox("Bład z połączeniem", MsgBoxStyle.Exclamation, "Sonda config - wynik kalibracji")
@@ -1279,6 +1289,10 @@ Public Class frmKal1Sondy
             End Try
         Catch ex As Exception
 
+        Finally
+            ' Polling resumes however the load ends, also when no file was chosen.
+            fKalibracja = False
+            Timer1.Enabled = True
         End Try
 
 
