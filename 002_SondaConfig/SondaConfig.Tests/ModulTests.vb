@@ -17,9 +17,11 @@ Public Class ModulTests
     End Sub
 
     <Fact>
-    Public Sub MonotonicityRaisesRepeatedVolumesByOneAndPads()
+    Public Sub MonotonicityRaisesAVolumeNotAboveThePreviousToOneMoreAndPads()
         Dim wynik As String = SprawdzMonotonicznosc("$BEGIN!$H00000!$V00000!$NEXT!$H01000!$V00100!$NEXT!$H02000!$V00100!$NEXT!$H09999!$V00220!$REJESTR!$AB1!$END!", 4, "AB1")
         Assert.Equal("$BEGIN!WYS_$H00000!OBJ_$V00000!$NEXT!WYS_$H01000!OBJ_$V00100!$NEXT!WYS_$H02000!OBJ_$V00101!$NEXT!WYS_$H09999!OBJ_$V00220!$REJESTR!$AB1!$END!", wynik)
+        wynik = SprawdzMonotonicznosc("$BEGIN!$H00000!$V00000!$NEXT!$H01000!$V00100!$NEXT!$H02000!$V00050!$REJESTR!$AB1!$END!", 3, "AB1")
+        Assert.EndsWith("WYS_$H02000!OBJ_$V00101!$REJESTR!$AB1!$END!", wynik)
     End Sub
 
     <Fact>

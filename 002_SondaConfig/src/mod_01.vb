@@ -107,10 +107,10 @@ Module mod_01
 
             iNowa = CInt(sPojemnosc)
             ' The first entry is never adjusted. A later one that is not above the previous is
-            ' raised by exactly 1, e.g. 100, 100 becomes 100, 101. The corrected value becomes the
-            ' next comparison base.
+            ' raised to one more than it, e.g. 100, 100 or 100, 50 becomes 100, 101. The corrected
+            ' value becomes the next comparison base.
             If (iNowa <= iPoprzednia) And (i > 0) Then
-                iNowa += 1
+                iNowa = iPoprzednia + 1
             End If
             iPoprzednia = iNowa
 
@@ -167,6 +167,7 @@ Module mod_01
             sw.Flush()
             sw.Close()
         Catch e As System.Exception
+            MsgBox("Nie można zapisać pliku." & vbCrLf & e.Message, MsgBoxStyle.Exclamation, "Sonda config")
         End Try
 
     End Sub
