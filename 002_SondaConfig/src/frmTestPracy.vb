@@ -254,7 +254,9 @@ Public Class frmTestPracy
         ' The port is closed before leaving so that another form can open it.
         If oCP.IsOpen Then oCP.Close()
         Dim oFrm As New frmMain
-        ' Hiding instead of closing keeps Closed from firing, so a second frmMain is not shown.
+        ' Hiding instead of closing keeps Closed from firing, so a second frmMain is not shown. The
+        ' hidden form stops polling the closed port.
+        Timer1.Enabled = False
         Me.Hide()
         oFrm.Show()
     End Sub
