@@ -680,8 +680,8 @@ Public Class frmKal1Sondy
 
         CalibracjaKompletna = CalibracjaKompletna + vbCrLf + "[EFEKT PO KALIBRACJI]"
 
-        ' OKinfo is unset when $OK! was not matched; the line is then empty and the file is still
-        ' written.
+        ' OKinfo is unset when no reply was matched ($ERR has left above); the line is then empty
+        ' and the file is still written.
         CalibracjaKompletna = CalibracjaKompletna + vbCrLf + OKinfo
 
         CalibracjaKompletna = CalibracjaKompletna + vbCrLf + "[WARTOSC MAX]"
