@@ -168,7 +168,7 @@ namespace temperatura
                     // nibble of bufor[1] is nonzero, so the text is "-23,5" and the bar value is
                     // 30-23 = 7.
                     Temperatura = bufor[2] >> 4;
-                    Temperatura = Temperatura + ((bufor[1] & (byte)0x0F) * 10);
+                    Temperatura = Temperatura + ((bufor[1] & 0x0F) * 10);
                     if ((bufor[1] & 0xf0) > 0)
                     {
                         // The bar has its zero at -30 degrees, which matches the scale in label1,
@@ -182,7 +182,7 @@ namespace temperatura
                         Temperatura1 = 30 + Temperatura;
                         TempString1 = "+" + Temperatura.ToString();
                     }
-                    if ((bufor[2] & (byte)0x0F) > 0)
+                    if ((bufor[2] & 0x0F) > 0)
                     {
                         TempString1 += ",5";
                     }
@@ -207,7 +207,7 @@ namespace temperatura
                 else
                 {
                     Temperatura = bufor[4] >> 4;
-                    Temperatura = Temperatura + ((bufor[3] & (byte)0x0F) * 10);
+                    Temperatura = Temperatura + ((bufor[3] & 0x0F) * 10);
                     if ((bufor[3] & 0xf0) > 0)
                     {
                         Temperatura2 = 30 - Temperatura;
@@ -218,7 +218,7 @@ namespace temperatura
                         Temperatura2 = 30 + Temperatura;
                         TempString2 = "+" + Temperatura.ToString();
                     }
-                    if ((bufor[4] & (byte)0x0F) > 0)
+                    if ((bufor[4] & 0x0F) > 0)
                     {
                         TempString2 += ",5";
                     }
@@ -243,7 +243,7 @@ namespace temperatura
                 else
                 {
                     Temperatura = bufor[6] >> 4;
-                    Temperatura = Temperatura + ((bufor[5] & (byte)0x0F) * 10);
+                    Temperatura = Temperatura + ((bufor[5] & 0x0F) * 10);
                     if ((bufor[5] & 0xf0) > 0)
                     {
                         Temperatura3 = 30 - Temperatura;
@@ -254,7 +254,7 @@ namespace temperatura
                         Temperatura3 = 30 + Temperatura;
                         TempString3 = "+" + Temperatura.ToString();
                     }
-                    if ((bufor[6] & (byte)0x0F) > 0)
+                    if ((bufor[6] & 0x0F) > 0)
                     {
                         TempString3 += ",5";
                     }
