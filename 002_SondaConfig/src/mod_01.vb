@@ -75,9 +75,8 @@ Module mod_01
     ''' </summary>
     Public Function SprawdzMonotonicznosc(ByVal sKalibracja As String, ByVal ilosc As Integer, ByVal Samochod As String) As Object
 
-        Dim MonoWysokosc(ilosc) As Integer
+        Dim MonoPojemnosc(ilosc) As Integer
         Dim MonoStrWysokosc(ilosc) As String
-        Dim separators() As Char = {"$"c, "!"c}
         Dim re As New System.Text.RegularExpressions.Regex("((REJESTR)([!][$])([\w]+[!]))")
         Dim iNowa As Integer
         Dim iPoprzednia As Integer
@@ -114,14 +113,14 @@ Module mod_01
             End If
             iPoprzednia = iNowa
 
-            MonoWysokosc(i) = iNowa   'Do Kalibracji
+            MonoPojemnosc(i) = iNowa   'Do Kalibracji
             MonoStrWysokosc(i) = sWysokosc 'Do Kalibracji
         Next
 
 
         sToAdd = "$BEGIN!"
         For i As Integer = 0 To ilosc - 1
-            sPojemnosc = MonoWysokosc(i).ToString
+            sPojemnosc = MonoPojemnosc(i).ToString
             ' Pads to 5 digits so that "V" plus the value makes the 6 characters the parser reads
             ' back. Values of 5 or more digits are left unchanged.
             Select Case sPojemnosc.Length - 1
@@ -158,7 +157,7 @@ Module mod_01
 
         Try
             NazwaPliku = DateTime.Now.Year & "-" & DateTime.Now.Month & "-" & DateTime.Now.Day & "_" & DateTime.Now.Hour & "-" & DateTime.Now.Minute & "-" & DateTime.Now.Second
-            PathProgramu = Application.StartupPath.ToString
+            PathProgramu = Application.StartupPath
             NazwaPliku = PathProgramu + "\" + NazwaPliku + "_" + Rejestracja + ".svksc"
             ' The file is opened for append, so a second write in the same second for the same
             ' registration adds to the existing file.
@@ -175,10 +174,8 @@ Module mod_01
     Public Function Wersja() As Object
         Dim NazwaProgramu As String
 
-        NazwaProgramu = Application.StartupPath.ToString
-
         ' Throws if the product version is shorter than 7 characters.
-        NazwaProgramu = "SV Sonda config ver. " + Application.ProductVersion.ToString.Substring(0, 7)
+        NazwaProgramu = "SV Sonda config ver. " + Application.ProductVersion.Substring(0, 7)
         Return NazwaProgramu
 
     End Function
@@ -201,7 +198,6 @@ Module mod_01
     ''' </summary>
     Public Function PrzeliczLitry(ByVal sWskazaniaSondy As String) As Object
 
-        Dim iTmp As Integer
         Dim sBB As String
         Dim sB2 As String
         Dim sBrakujacyWspolczynnik As String
