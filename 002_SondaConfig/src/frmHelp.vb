@@ -20,10 +20,8 @@ Partial Public Class frmHelp
         ' The list is filled before the title is set. This must run only once per instance,
         ' because the help routine appends lines and never removes earlier ones.
         Call WpiszTextHelp()
-        Dim tytul1 As String
         ' This replaces the designer title "Opis funkcji" with the string returned by Wersja.
-        tytul1 = Wersja()
-        Me.Text = tytul1
+        Me.Text = Wersja()
     End Sub
 
     ''' <summary>

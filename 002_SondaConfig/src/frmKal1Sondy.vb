@@ -50,7 +50,7 @@ Public Class frmKal1Sondy
         Dim cptext As Integer
 
 
-        Me.Text = CType(Wersja(), String)
+        Me.Text = Wersja()
 
         ' COM1 to COM4 are probed through oCP before the Options dialog, while the form's own port
         ' is still closed.
@@ -475,7 +475,7 @@ Public Class frmKal1Sondy
 
             ' Pobieranie kolejnych wartości z listy upust w litrach
             Dim valIL As String = Li.SubItems(1).Text
-            ' MARKER: PRZELICZNIK UWZGLĘDNIAMY W BAKU
+            ' PRZELICZNIK UWZGLĘDNIAMY W BAKU
             ' ODJĘCIE WIELOKROTNIE DLA KAŻDEGO LITRA (upust)
             Dim tempNEG As Double = FullBak - CDbl(valIL)
             ' Remaining fuel is scaled to the MAX range. Tank 100 l and MAX 200 give
@@ -912,13 +912,9 @@ Public Class frmKal1Sondy
         End Try
 
         Try
-            Dim i As Integer = 0
-            Dim iRead As Integer = 0
             Odpowiedz_oCP = ""
-            Dim n As Integer = 0
             fOCPRead = 0 ' odpytywane
             Dim ostatni As String = ""
-            Dim temp_32 As String = ""
 
             ' The reply must begin with 0x06 followed by 0x30. Another 0x06 later, or any other
             ' first byte, ends with the calibrate-the-probe message. At most six bytes are read,
@@ -1006,7 +1002,7 @@ Public Class frmKal1Sondy
             .CheckFileExists = True
             .Filter = "Pliki wynikowe kailbracji sond cyfrowych SuperVisor|*.svksc"
             .DefaultExt = "svksc"
-            .InitialDirectory() = Application.StartupPath.ToString
+            .InitialDirectory = Application.StartupPath
             .Multiselect = False
         End With
         Dim strFilename As String
@@ -1218,7 +1214,7 @@ Public Class frmKal1Sondy
                 .CheckFileExists = True
                 .Filter = "Pliki wynikowe kailbracji sond cyfrowych SuperVisor|*.svksc"
                 .DefaultExt = "svksc"
-                .InitialDirectory() = Application.StartupPath.ToString
+                .InitialDirectory = Application.StartupPath
                 .Multiselect = False
             End With
             Dim strFilename As String

@@ -26,8 +26,8 @@ Public Class frmTestPracy
     End Sub
 
     Private Sub PictureBox1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox1.Click
-        Dim i As New frmAbout
-        i.ShowDialog()
+        Dim oAbout As New frmAbout
+        oAbout.ShowDialog()
     End Sub
     Private Function IsPortAvailable(ByVal ComPort As Integer) As Boolean
         'Try to open the port, if it fails, check to see if it fail on the open
@@ -44,8 +44,7 @@ Public Class frmTestPracy
     End Function
 
     Private Sub frmTestPracy_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim st As String = Wersja()
-        Me.Text = st
+        Me.Text = Wersja()
         For i As Integer = 0 To 3
             ' Entry i holds the result for port i+1, so ports 1 to 4 are probed.
             mComs(i) = IsPortAvailable(i + 1)
